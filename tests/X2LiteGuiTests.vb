@@ -1,6 +1,29 @@
 Public Class X2LiteGuiTests
     Inherits FormTest
 
+    ''' <summary>
+    ''' A started Form1 with x2cable.exe beside it and the join panel open, that writes its scripts
+    ''' in Dir.
+    ''' </summary>
+    Private Function Started() As x2litegui.Form1
+        File.WriteAllText("x2cable.exe", "")
+        File.WriteAllText("setup.ini", "Sized = 1")
+        Dim f As New x2litegui.Form1
+        f.Show()
+        f.flashfile = Path.Combine(Dir, "flash.bat")
+        f.readfile = Path.Combine(Dir, "read.bat")
+        f.copyfile = Path.Combine(Dir, "copy.bat")
+        f.tempbin = Path.Combine(Dir, "tempbin.bat")
+        Return f
+    End Function
+
+    Private Function NewFile(ByVal name As String, ByVal size As Integer) As String
+        Dim data(size - 1) As Byte
+        Call New Random(name.Length).NextBytes(data)
+        File.WriteAllBytes(Path.Combine(Dir, name), data)
+        Return Path.Combine(Dir, name)
+    End Function
+
     <Fact>
     Public Sub FirstStartWithoutX2cableDisablesCableJobsAndOpensCompact()
         Dim f As New x2litegui.Form1
@@ -54,5 +77,55 @@ Public Class X2LiteGuiTests
         abouts.ForEach(Sub(x) x.Close())
         f.Close()
         g.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FlashNeedsAFileAndRepeatsA256KBBiosTo1024KB()
+        Dim f = Started()
+        Assert.Equal({"No file to flash?"}, Boxes(AddressOf f.Button1.PerformClick))
+        f.TextBox1.Text = NewFile("full.bin", 1024 * 1024)
+        Assert.Empty(Boxes(AddressOf f.Button1.PerformClick))
+        Assert.Contains("x2cable.exe w """ & f.TextBox1.Text & """", File.ReadAllLines(f.flashfile))
+        f.TextBox1.Text = NewFile("part.bin", 256 * 1024)
+        Try
+            Assert.Equal({"Bios file created!"}, Boxes(AddressOf f.Button1.PerformClick))
+        Finally
+            File.Delete("/temp.bin")
+        End Try
+        Dim part As String = """" & f.TextBox1.Text & """"
+        Assert.Equal("copy /b  " & String.Join(" + ", {part, part, part, part}) & "  ""c:\temp.bin""", File.ReadAllLines(f.tempbin)(0))
+        Assert.Contains("x2cable.exe w  C:\temp.bin", File.ReadAllLines(f.flashfile))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ReadNeedsANameAndWritesTheCableCall()
+        Dim f = Started()
+        Assert.Equal({"Read to null?"}, Boxes(AddressOf f.Button3.PerformClick))
+        f.TextBox2.Text = "out.bin"
+        Assert.Empty(Boxes(AddressOf f.Button3.PerformClick))
+        Assert.Contains("x2cable.exe r ""out.bin""", File.ReadAllLines(f.readfile))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub JoinChecksThePartsAndMakesTheBios()
+        Dim f = Started()
+        Dim a As String = NewFile("a.bin", 256 * 1024), b As String = NewFile("bb.bin", 256 * 1024)
+        Dim small As String = NewFile("small.bin", 100)
+        f.nametb.Text = Path.Combine(Dir, "bios.bin")
+        Dim join = Function(one As String, two As String, three As String, four As String)
+                       f.Part1tb.Text = one
+                       f.part2tb.Text = two
+                       f.part3tb.Text = three
+                       f.part4tb.Text = four
+                       Return Boxes(AddressOf f.Button14.PerformClick)
+                   End Function
+        Assert.Equal({"Part2 != Part1"}, join(a, b, a, a))
+        Assert.Equal({"File is wrong size"}, join(small, small, a, a))
+        Assert.Equal({"Bios file created!"}, join(a, a, b, b))
+        Dim bios As Byte() = {a, a, b, b}.SelectMany(Function(p) File.ReadAllBytes(p)).ToArray()
+        Assert.Equal(bios, File.ReadAllBytes(f.nametb.Text))
+        f.Close()
     End Sub
 End Class

@@ -50,6 +50,11 @@ Public Class X2LiteFlasherTests
             File.WriteAllBytes(box.Text, part)
         Next
         f.nametb.Text = Path.Combine(Dir, "bios.bin")
+        Dim part3 As String = f.part3tb.Text
+        f.part3tb.Text = Path.Combine(Dir, "missing.bin")
+        Assert.Equal({"No part?"}, Boxes(AddressOf f.Button14.PerformClick))
+        Assert.False(File.Exists(f.nametb.Text))
+        f.part3tb.Text = part3
         Assert.Equal({"Bios file created!"}, Boxes(AddressOf f.Button14.PerformClick))
         Assert.Equal(bios.ToArray(), File.ReadAllBytes(f.nametb.Text))
         f.Close()

@@ -86,6 +86,9 @@ Public Class X2LiteGuiTests
         f.TextBox1.Text = NewFile("full.bin", 1024 * 1024)
         Assert.Empty(Boxes(AddressOf f.Button1.PerformClick))
         Assert.Contains("x2cable.exe w """ & f.TextBox1.Text & """", File.ReadAllLines(f.flashfile))
+        f.TextBox1.Text = NewFile("off.bin", 256 * 1024 + 1)
+        Assert.Equal({"File is wrong size"}, Boxes(AddressOf f.Button1.PerformClick))
+        Assert.False(File.Exists(f.tempbin))
         f.TextBox1.Text = NewFile("part.bin", 256 * 1024)
         Try
             Assert.Equal({"Bios file created!"}, Boxes(AddressOf f.Button1.PerformClick))
@@ -122,6 +125,8 @@ Public Class X2LiteGuiTests
                        Return Boxes(AddressOf f.Button14.PerformClick)
                    End Function
         Assert.Equal({"Part2 != Part1"}, join(a, b, a, a))
+        Dim missing As String = Path.Combine(Dir, "missing.bin")
+        Assert.Equal({"No Part 1?"}, join(missing, missing, a, a))
         Assert.Equal({"File is wrong size"}, join(small, small, a, a))
         Assert.Equal({"Bios file created!"}, join(a, a, b, b))
         Dim bios As Byte() = {a, a, b, b}.SelectMany(Function(p) File.ReadAllBytes(p)).ToArray()

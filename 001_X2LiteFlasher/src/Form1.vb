@@ -189,6 +189,13 @@ Public Class Form1
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         Dim strCommand As String
 
+        ' The copy runs hidden, so a part that is missing would go unseen.
+        For Each part As String In {Part1tb.Text, part2tb.Text, part3tb.Text, part4tb.Text}
+            If Not System.IO.File.Exists(part) Then
+                MsgBox("Part file not found: " & part, MsgBoxStyle.Exclamation, "No part?")
+                Exit Sub
+            End If
+        Next
         ' copy /b joins the four parts byte for byte, in the order Part1 to Part4, into the file
         ' named in nametb.
         strCommand = "copy /b  """ & SafeArg(Part1tb.Text) & """ + """ & SafeArg(part2tb.Text) & """ + """ & SafeArg(part3tb.Text) & """ + """ & SafeArg(part4tb.Text) & """  """ & SafeArg(nametb.Text) & """"

@@ -70,7 +70,7 @@ Public Class Form1
                     Shell(flashfile, 1, False)
                     Exit Sub
                 ElseIf filesizecorrect = 0 Then
-                    ' filesizeis holds the rounded KB size just set by Filesize.
+                    ' filesizeis holds the KB size just set by Filesize.
                     Call FileSizeCorrection(TextBox1.Text, filesizeis)
 
                 End If
@@ -212,6 +212,10 @@ Public Class Form1
             MsgBox("Part 4 file not specified", MsgBoxStyle.Exclamation, "No Part 4?")
         ElseIf nametb.Text = "" Then
             MsgBox("Where should it be saved?", MsgBoxStyle.Exclamation, "Hey, where should it be saved?")
+        ElseIf Not System.IO.File.Exists(Part1tb.Text) Then
+            MsgBox("Part 1 file not found", MsgBoxStyle.Exclamation, "No Part 1?")
+        ElseIf Not System.IO.File.Exists(part3tb.Text) Then
+            MsgBox("Part 3 file not found", MsgBoxStyle.Exclamation, "No Part 3?")
         ElseIf Part1tb.Text = part2tb.Text Then
             Call Filesize(Part1tb.Text, 256)
             If filesizecorrect = 0 Then
@@ -368,8 +372,8 @@ Public Class Form1
         End If
     End Sub
     ''' <summary>
-    ''' Sets filesizecorrect to 1 when the file is exactly reqsize KB, else 0; filesizeis always
-    ''' receives the size in KB.
+    ''' Sets filesizecorrect to 1 when the file is exactly reqsize KB, else 0; filesizeis receives
+    ''' the size in KB, or 0 when the length is not a whole number of KB.
     ''' </summary>
     Public Sub Filesize(ByVal file As String, ByVal reqsize As Integer)
         Dim s As String
@@ -379,18 +383,16 @@ Public Class Form1
         ' 1024 bytes. For example, 262144 bytes gives 256.0 and passes for reqsize 256.
         If (FInfo.Length / 1024) = reqsize Then
             filesizecorrect = 1
-            ' Assigning the Double to an Integer rounds to the nearest whole KB, so filesizeis is
-            ' whole even when the length is not.
             filesizeis = FInfo.Length / 1024
         Else
             filesizecorrect = 0
-            filesizeis = FInfo.Length / 1024
+            ' Rounded, a file a few bytes off 256 or 512 KB would be padded.
+            filesizeis = If(FInfo.Length Mod 1024 = 0, FInfo.Length / 1024, 0)
         End If
     End Sub
     Public Sub FileSizeCorrection(ByRef file As String, ByRef size As Integer)
         ' Padding repeats the image until it reaches 1024 KB: a 256 KB file is joined four times
-        ' (4 × 256 = 1024), and a 512 KB file twice. For any other size nothing is written,
-        ' flashed or reported.
+        ' (4 × 256 = 1024), and a 512 KB file twice. Any other size is reported and not flashed.
         If size = 256 Then
 
             ' This is set before the copy runs, so OnClosed removes C:\temp.bin even if later
@@ -455,6 +457,8 @@ Public Class Form1
             Catch ex As Exception
                 MsgBox("Some Error:," & vbCrLf & ex.Message)
             End Try
+        Else
+            MsgBox("Bios file is the wrong size, must be 256, 512 or 1024kb", , "File is wrong size")
         End If
     End Sub
 

@@ -31,7 +31,7 @@ Public Class Form1
     Public filesizeis As Integer
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
-            SaveFileDialog1.ShowDialog()
+            If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             TextBox2.Text = SaveFileDialog1.FileName.ToString
         Catch
         End Try
@@ -153,9 +153,9 @@ Public Class Form1
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Try
-            ' The dialog result is ignored. After Cancel, FileName keeps the last pick made in
-            ' this shared dialog, possibly for another box.
-            OpenFileDialog1.ShowDialog()
+            ' After Cancel, FileName keeps the last pick made in this shared dialog, possibly for
+            ' another box, so the box keeps its value.
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             Part1tb.Text = OpenFileDialog1.FileName.ToString
         Catch
         End Try
@@ -163,7 +163,7 @@ Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             TextBox1.Text = OpenFileDialog1.FileName.ToString
         Catch
         End Try
@@ -171,7 +171,7 @@ Public Class Form1
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             part2tb.Text = OpenFileDialog1.FileName.ToString
         Catch
         End Try
@@ -179,7 +179,7 @@ Public Class Form1
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Try
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             part3tb.Text = OpenFileDialog1.FileName.ToString
         Catch
         End Try
@@ -187,7 +187,7 @@ Public Class Form1
 
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Try
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             part4tb.Text = OpenFileDialog1.FileName.ToString
         Catch
         End Try
@@ -195,7 +195,7 @@ Public Class Form1
 
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         Try
-            SaveFileDialog1.ShowDialog()
+            If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
             nametb.Text = SaveFileDialog1.FileName.ToString
         Catch
         End Try

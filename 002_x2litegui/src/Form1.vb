@@ -328,7 +328,7 @@ Public Class Form1
                 MsgBox("The file setup.ini was not found, it will now be created...", , "First start?")
             End If
             Call ShowBM(0)
-            ' A failed CDbl leaves setup.ini open as file 1.
+            ' A failed read or CDbl leaves setup.ini open as file 1.
             FileClose(1)
             FileOpen(1, "setup.ini", OpenMode.Output)
             Print(1, "First start")

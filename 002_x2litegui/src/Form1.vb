@@ -67,7 +67,7 @@ Public Class Form1
                     FileClose(1)
                     ' Style 1 opens the console with focus and False returns at once. The Pause
                     ' line keeps the window open so the cable tool's output can be read.
-                    Shell(flashfile, 1, False)
+                    Shell(flashfile, AppWinStyle.NormalFocus, False)
                     Exit Sub
                 ElseIf filesizecorrect = 0 Then
                     ' filesizeis holds the KB size just set by Filesize.
@@ -97,7 +97,7 @@ Public Class Form1
                 PrintLine(1)
                 PrintLine(1, "Pause")
                 FileClose(1)
-                Shell(readfile, 1, False)
+                Shell(readfile, AppWinStyle.NormalFocus, False)
             Catch ex As Exception
                     MsgBox("Can't create batfile," & vbCrLf & ex.Message)
             End Try
@@ -117,7 +117,7 @@ Public Class Form1
             PrintLine(1)
             PrintLine(1, "Pause")
             FileClose(1)
-            Shell(erasefile, 1, False)
+            Shell(erasefile, AppWinStyle.NormalFocus, False)
 
         Catch ex As Exception
             MsgBox("Can't create batfile," & vbCrLf & ex.Message)
@@ -137,7 +137,7 @@ Public Class Form1
             PrintLine(1)
             PrintLine(1, "Pause")
             FileClose(1)
-            Shell(mfgfile, 1, False)
+            Shell(mfgfile, AppWinStyle.NormalFocus, False)
 
         Catch ex As Exception
             MsgBox("Can't create batfile," & vbCrLf & ex.Message)
@@ -245,7 +245,7 @@ Public Class Form1
                     FileClose(1)
                     ' Style 0 hides the console and True waits for copy to end, so the message
                     ' below appears only after the joined file is written.
-                    Shell(copyfile, 0, True)
+                    Shell(copyfile, AppWinStyle.Hide, True)
                     MsgBox("File created as: " & nametb.Text, MsgBoxStyle.Information, "Bios file created!")
                 Catch ex As Exception
                     MsgBox("Can't create batfile," & vbCrLf & ex.Message)
@@ -406,7 +406,7 @@ Public Class Form1
                 FileClose(1)
                 ' This waits, hidden, for the copy so C:\temp.bin exists before the flash batch
                 ' below is started.
-                Shell(tempbin, 0, True)
+                Shell(tempbin, AppWinStyle.Hide, True)
                 MsgBox("Bios size corrected, temporary bios file being flashed: C:\temp.bin", MsgBoxStyle.Information, "Bios file created!")
             Catch ex As Exception
                 MsgBox("Some error:," & vbCrLf & ex.Message)
@@ -423,7 +423,7 @@ Public Class Form1
                 PrintLine(1, "pause")
                 PrintLine(1)
                 FileClose(1)
-                Shell(flashfile, 1, False)
+                Shell(flashfile, AppWinStyle.NormalFocus, False)
             Catch ex As Exception
                 MsgBox("Some Error:," & vbCrLf & ex.Message)
             End Try
@@ -436,7 +436,7 @@ Public Class Form1
                 FileOpen(1, tempbin, OpenMode.Output)
                 PrintLine(1, sText)
                 FileClose(1)
-                Shell(tempbin, 0, True)
+                Shell(tempbin, AppWinStyle.Hide, True)
                 MsgBox("Bios size corrected, temporary bios file being flashed: C:\temp.bin", MsgBoxStyle.Information, "Bios file created!")
             Catch ex As Exception
                 MsgBox("Some error:," & vbCrLf & ex.Message)
@@ -453,7 +453,7 @@ Public Class Form1
                 PrintLine(1)
                 PrintLine(1, "Pause")
                 FileClose(1)
-                Shell(flashfile, 1, False)
+                Shell(flashfile, AppWinStyle.NormalFocus, False)
             Catch ex As Exception
                 MsgBox("Some Error:," & vbCrLf & ex.Message)
             End Try

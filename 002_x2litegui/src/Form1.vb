@@ -49,8 +49,8 @@ Public Class Form1
         If TextBox1.Text = "" Then
             MsgBox("What file should be flashed?", MsgBoxStyle.Exclamation, "No file to flash?")
         Else
-            Dim sText1 As String
-            sText1 = "x2cable.exe w " & Chr(34) & TextBox1.Text.ToString & Chr(34)
+            Dim strCommand As String
+            strCommand = "x2cable.exe w " & Chr(34) & TextBox1.Text.ToString & Chr(34)
             Try
                 ' Flashing needs a 1024 KB image. Other sizes go to FileSizeCorrection, which pads
                 ' only 256 or 512 KB files.
@@ -61,7 +61,7 @@ Public Class Form1
                     ' batch.
                     FileOpen(1, flashfile, OpenMode.Output)
                     PrintLine(1, "cd " & Chr(34) & Application.StartupPath + "\" & Chr(34))
-                    PrintLine(1, sText1)
+                    PrintLine(1, strCommand)
                     PrintLine(1)
                     PrintLine(1, "Pause")
                     FileClose(1)
@@ -87,13 +87,13 @@ Public Class Form1
         If TextBox2.Text = "" Then
             MsgBox("Where should the bios be saved?", MsgBoxStyle.Exclamation, "Read to null?")
         Else
-            Dim sText001 As String
-            sText001 = "x2cable.exe r " & Chr(34) & TextBox2.Text.ToString & Chr(34)
+            Dim strCommand As String
+            strCommand = "x2cable.exe r " & Chr(34) & TextBox2.Text.ToString & Chr(34)
             Try
                 FileOpen(1, readfile, OpenMode.Output)
                 PrintLine(1, "@echo off")
                 PrintLine(1, "cd " & Chr(34) & Application.StartupPath + "\" & Chr(34))
-                PrintLine(1, sText001)
+                PrintLine(1, strCommand)
                 PrintLine(1)
                 PrintLine(1, "Pause")
                 FileClose(1)
@@ -127,13 +127,13 @@ Public Class Form1
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        Dim sText002 As String
-        sText002 = "x2cable.exe i"
+        Dim strCommand As String
+        strCommand = "x2cable.exe i"
         Try
             FileOpen(1, mfgfile, OpenMode.Output)
             PrintLine(1, "@echo off")
             PrintLine(1, "cd " & Chr(34) & Application.StartupPath + Chr(34))
-            PrintLine(1, sText002)
+            PrintLine(1, strCommand)
             PrintLine(1)
             PrintLine(1, "Pause")
             FileClose(1)
@@ -234,13 +234,13 @@ Public Class Form1
 
                 End If
 
-                Dim sText004 As String
+                Dim strCommand As String
                 ' copy /b concatenates the files in binary in the listed order, so four 256 KB
                 ' parts give a 1024 KB image. The quotes keep paths with spaces as one argument.
-                sText004 = "copy /b  " & Chr(34) & Part1tb.Text & Chr(34) & " + " & Chr(34) & part2tb.Text & Chr(34) & " + " & Chr(34) & part3tb.Text & Chr(34) & " + " & Chr(34) & part4tb.Text & Chr(34) & "  " & Chr(34) & nametb.Text & Chr(34)
+                strCommand = "copy /b  " & Chr(34) & Part1tb.Text & Chr(34) & " + " & Chr(34) & part2tb.Text & Chr(34) & " + " & Chr(34) & part3tb.Text & Chr(34) & " + " & Chr(34) & part4tb.Text & Chr(34) & "  " & Chr(34) & nametb.Text & Chr(34)
                 Try
                     FileOpen(1, copyfile, OpenMode.Output)
-                    PrintLine(1, sText004)
+                    PrintLine(1, strCommand)
                     PrintLine(1)
                     FileClose(1)
                     ' Style 0 hides the console and True waits for copy to end, so the message
@@ -414,12 +414,12 @@ Public Class Form1
 
 
             Try
-                Dim sText006 As String
-                sText006 = "x2cable.exe w  C:\temp.bin"
+                Dim strCommand As String
+                strCommand = "x2cable.exe w  C:\temp.bin"
                 FileOpen(1, flashfile, OpenMode.Output)
                 PrintLine(1, "@echo off")
                 PrintLine(1, "cd " & Chr(34) & Application.StartupPath + Chr(34))
-                PrintLine(1, sText006)
+                PrintLine(1, strCommand)
                 PrintLine(1, "pause")
                 PrintLine(1)
                 FileClose(1)
@@ -444,12 +444,12 @@ Public Class Form1
 
 
             Try
-                Dim sText006 As String
-                sText006 = "x2cable.exe w  C:\temp.bin"
+                Dim strCommand As String
+                strCommand = "x2cable.exe w  C:\temp.bin"
                 FileOpen(1, flashfile, OpenMode.Output)
                 PrintLine(1, "@echo off")
                 PrintLine(1, "cd " & Chr(34) & Application.StartupPath + Chr(34))
-                PrintLine(1, sText006)
+                PrintLine(1, strCommand)
                 PrintLine(1)
                 PrintLine(1, "Pause")
                 FileClose(1)

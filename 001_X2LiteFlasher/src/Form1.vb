@@ -41,7 +41,7 @@ Public Class Form1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            TextBox1.Text = OpenFileDialog1.FileName.ToString
+            TextBox1.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -65,7 +65,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim strCommand As String = Application.StartupPath & "\x2cable.exe w """ & SafeArg(TextBox1.Text.ToString) & """"
+        Dim strCommand As String = Application.StartupPath & "\x2cable.exe w """ & SafeArg(TextBox1.Text) & """"
         Try
             ' OpenMode.Output truncates, so each run replaces the previous script of the same
             ' name.
@@ -85,7 +85,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim strCommand As String = Application.StartupPath & "\x2cable.exe r """ & SafeArg(TextBox2.Text.ToString) & """"
+        Dim strCommand As String = Application.StartupPath & "\x2cable.exe r """ & SafeArg(TextBox2.Text) & """"
         Try
             FileOpen(1, readfile, OpenMode.Output)
             PrintLine(1, strCommand)
@@ -149,7 +149,7 @@ Public Class Form1
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            Part1tb.Text = OpenFileDialog1.FileName.ToString
+            Part1tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -157,7 +157,7 @@ Public Class Form1
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            part2tb.Text = OpenFileDialog1.FileName.ToString
+            part2tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -165,7 +165,7 @@ Public Class Form1
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            part3tb.Text = OpenFileDialog1.FileName.ToString
+            part3tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -173,7 +173,7 @@ Public Class Form1
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            part4tb.Text = OpenFileDialog1.FileName.ToString
+            part4tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -181,7 +181,7 @@ Public Class Form1
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         Try
             If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            nametb.Text = SaveFileDialog1.FileName.ToString
+            nametb.Text = SaveFileDialog1.FileName
         Catch
         End Try
     End Sub

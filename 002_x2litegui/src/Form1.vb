@@ -32,7 +32,7 @@ Public Class Form1
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
             If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            TextBox2.Text = SaveFileDialog1.FileName.ToString
+            TextBox2.Text = SaveFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -50,7 +50,7 @@ Public Class Form1
             MsgBox("What file should be flashed?", MsgBoxStyle.Exclamation, "No file to flash?")
         Else
             Dim strCommand As String
-            strCommand = "x2cable.exe w " & Chr(34) & TextBox1.Text.ToString & Chr(34)
+            strCommand = "x2cable.exe w " & Chr(34) & TextBox1.Text & Chr(34)
             Try
                 ' Flashing needs a 1024 KB image. Other sizes go to FileSizeCorrection, which pads
                 ' only 256 or 512 KB files.
@@ -88,7 +88,7 @@ Public Class Form1
             MsgBox("Where should the bios be saved?", MsgBoxStyle.Exclamation, "Read to null?")
         Else
             Dim strCommand As String
-            strCommand = "x2cable.exe r " & Chr(34) & TextBox2.Text.ToString & Chr(34)
+            strCommand = "x2cable.exe r " & Chr(34) & TextBox2.Text & Chr(34)
             Try
                 FileOpen(1, readfile, OpenMode.Output)
                 PrintLine(1, "@echo off")
@@ -156,7 +156,7 @@ Public Class Form1
             ' After Cancel, FileName keeps the last pick made in this shared dialog, possibly for
             ' another box, so the box keeps its value.
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            Part1tb.Text = OpenFileDialog1.FileName.ToString
+            Part1tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -164,7 +164,7 @@ Public Class Form1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            TextBox1.Text = OpenFileDialog1.FileName.ToString
+            TextBox1.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -172,7 +172,7 @@ Public Class Form1
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            part2tb.Text = OpenFileDialog1.FileName.ToString
+            part2tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -180,7 +180,7 @@ Public Class Form1
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            part3tb.Text = OpenFileDialog1.FileName.ToString
+            part3tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -188,7 +188,7 @@ Public Class Form1
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Try
             If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            part4tb.Text = OpenFileDialog1.FileName.ToString
+            part4tb.Text = OpenFileDialog1.FileName
         Catch
         End Try
     End Sub
@@ -196,7 +196,7 @@ Public Class Form1
     Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         Try
             If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-            nametb.Text = SaveFileDialog1.FileName.ToString
+            nametb.Text = SaveFileDialog1.FileName
         Catch
         End Try
     End Sub

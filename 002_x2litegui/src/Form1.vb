@@ -376,8 +376,6 @@ Public Class Form1
     ''' the size in KB, or 0 when the length is not a whole number of KB.
     ''' </summary>
     Public Sub Filesize(ByVal file As String, ByVal reqsize As Integer)
-        Dim s As String
-        s = file
         Dim FInfo As New System.IO.FileInfo(file)
         ' VB "/" divides as Double, so this matches only when the length is an exact multiple of
         ' 1024 bytes. For example, 262144 bytes gives 256.0 and passes for reqsize 256.
